@@ -16,7 +16,7 @@ Public Class Form1Tests
     Private ReadOnly work As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private ReadOnly plugins As String = Path.Combine(work, "插件")
     Private ReadOnly commandLine As String = Path.Combine(work, "acad.txt")
-    Private form As New CAD插件管理.Form1()
+    Private ReadOnly form As New CAD插件管理.Form1()
     Private ReadOnly said As New List(Of String)
     Private WithEvents answerer As New Timer With {.Interval = 100, .Enabled = True}
 
