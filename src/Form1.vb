@@ -8,7 +8,7 @@ Public Class Form1
     ''' Saves the chosen folder to setfin.txt, then relists its files.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        FolderBrowserDialog1.ShowDialog()
+        If FolderBrowserDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         TextBox1.Text = FolderBrowserDialog1.SelectedPath + "\"
         Dim strpath As String = Application.StartupPath & "\setfin.txt"
         ' Opening a hidden file for overwrite throws, so the Hidden attribute set later in this
@@ -96,6 +96,9 @@ Public Class Form1
 
     Private Sub 加载ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 加载ToolStripMenuItem.Click
         Dim strpath As String = Application.StartupPath & "\temp.vbs"
+        ' A temp.vbs that an earlier load left hidden can't be overwritten until the Hidden attribute
+        ' is cleared.
+        If System.IO.File.Exists(strpath) Then System.IO.File.SetAttributes(strpath, System.IO.FileAttributes.Normal)
         Dim aStreamWriter As System.IO.StreamWriter = New System.IO.StreamWriter(strpath, False, System.Text.Encoding.GetEncoding("GB2312"))
         aStreamWriter.WriteLine("Set fs = CreateObject(""Scripting.FileSystemObject"" )")
         aStreamWriter.WriteLine("Set ws = CreateObject(""WScript.Shell"")")
@@ -119,7 +122,7 @@ Public Class Form1
         ' The pause gives AutoCAD time to take the command before the script deletes itself. Every
         ' load overwrites the same temp.vbs.
         aStreamWriter.WriteLine("WScript.Sleep 1000")
-        aStreamWriter.WriteLine("fs.DeleteFile(WScript.ScriptName) ")
+        aStreamWriter.WriteLine("fs.DeleteFile(WScript.ScriptFullName) ")
         aStreamWriter.WriteLine("Set fs = Nothing : Set ws = Nothing")
         aStreamWriter.Flush()
         aStreamWriter.Close()
@@ -135,6 +138,7 @@ Public Class Form1
     ''' </summary>
     Private Sub DataGridView1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataGridView1.DoubleClick
         Dim strpath As String = Application.StartupPath & "\temp.vbs"
+        If System.IO.File.Exists(strpath) Then System.IO.File.SetAttributes(strpath, System.IO.FileAttributes.Normal)
         Dim aStreamWriter As System.IO.StreamWriter = New System.IO.StreamWriter(strpath, False, System.Text.Encoding.GetEncoding("GB2312"))
         aStreamWriter.WriteLine("Set fs = CreateObject(""Scripting.FileSystemObject"" )")
         aStreamWriter.WriteLine("Set ws = CreateObject(""WScript.Shell"")")
@@ -149,7 +153,7 @@ Public Class Form1
         aStreamWriter.WriteLine("  ThisDrawing.SendCommand (""(load """""" & """ & TextBox2.Text & """"")"" & vbCr)")
         aStreamWriter.WriteLine("End If")
         aStreamWriter.WriteLine("WScript.Sleep 1000")
-        aStreamWriter.WriteLine("fs.DeleteFile(WScript.ScriptName) ")
+        aStreamWriter.WriteLine("fs.DeleteFile(WScript.ScriptFullName) ")
         aStreamWriter.WriteLine("Set fs = Nothing : Set ws = Nothing")
         aStreamWriter.Flush()
         aStreamWriter.Close()
@@ -171,6 +175,7 @@ Public Class Form1
 
     Private Sub 全部加载ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 全部加载ToolStripMenuItem.Click
         Dim strpath As String = Application.StartupPath & "\temp.vbs"
+        If System.IO.File.Exists(strpath) Then System.IO.File.SetAttributes(strpath, System.IO.FileAttributes.Normal)
         Dim aStreamWriter As System.IO.StreamWriter = New System.IO.StreamWriter(strpath, False, System.Text.Encoding.GetEncoding("GB2312"))
         aStreamWriter.WriteLine("Set fs = CreateObject(""Scripting.FileSystemObject"" )")
         aStreamWriter.WriteLine("Set ws = CreateObject(""WScript.Shell"")")
@@ -189,7 +194,7 @@ Public Class Form1
         Next
         aStreamWriter.WriteLine("End If")
         aStreamWriter.WriteLine("WScript.Sleep 1000")
-        aStreamWriter.WriteLine("fs.DeleteFile(WScript.ScriptName) ")
+        aStreamWriter.WriteLine("fs.DeleteFile(WScript.ScriptFullName) ")
         aStreamWriter.WriteLine("Set fs = Nothing : Set ws = Nothing")
         aStreamWriter.Flush()
         aStreamWriter.Close()

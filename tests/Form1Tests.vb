@@ -18,6 +18,7 @@ Public Class Form1Tests
     Private ReadOnly commandLine As String = Path.Combine(work, "acad.txt")
     Private ReadOnly form As New CAD插件管理.Form1()
     Private ReadOnly said As New List(Of String)
+    Private cancelling As Boolean
     Private WithEvents answerer As New Timer With {.Interval = 100, .Enabled = True}
 
     Public Sub New()
@@ -25,18 +26,19 @@ Public Class Form1Tests
         File.WriteAllText(Path.Combine(plugins, "a.lsp"), "")
         File.WriteAllText(Path.Combine(plugins, "b.fas"), "")
         File.Delete(setfin)
-        ' Windows Script Host deletes WScript.ScriptName from the working directory.
-        Environment.CurrentDirectory = Application.StartupPath
+        ' A working folder other than the program's, as when it is started from elsewhere.
+        Environment.CurrentDirectory = work
         Environment.SetEnvironmentVariable("ACAD_COMMAND_LINE", commandLine)
     End Sub
 
-    ' Answers every modal window that Form1 opens with its default button, as a user would, and
-    ' keeps what it said (a message box's text, else its title), so that no test waits on one.
+    ' Answers every modal window that Form1 opens with its default button (its cancel button while
+    ' cancelling), as a user would, and keeps what it said (a message box's text, else its title),
+    ' so that no test waits on one.
     Private Sub Answer() Handles answerer.Tick
         For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot form).ToList()
             Dim text = dialog.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
             said.Add(If(text Is Nothing, dialog.Text, CStr(text.GetValue(dialog))))
-            dialog.AcceptButton.PerformClick()
+            Call If(cancelling, dialog.CancelButton, dialog.AcceptButton).PerformClick()
         Next
     End Sub
 
@@ -107,6 +109,18 @@ Public Class Form1Tests
         form.FolderBrowserDialog1.SelectedPath = plugins
         form.Button1.PerformClick()
         Assert.Equal(gb2312.GetBytes(plugins & "\" & Environment.NewLine), File.ReadAllBytes(setfin))
+        AssertListed()
+    End Sub
+
+    <Fact>
+    Public Sub BrowseCancelledKeepsTheSavedFolder()
+        SaveFolder(plugins)
+        Dim saved = File.ReadAllBytes(setfin)
+        form.Show()
+        cancelling = True
+        form.Button1.PerformClick()
+        Assert.Equal(saved, File.ReadAllBytes(setfin))
+        Assert.Equal(plugins & "\", form.TextBox1.Text)
         AssertListed()
     End Sub
 
